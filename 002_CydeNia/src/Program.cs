@@ -74,7 +74,7 @@ namespace CydeNia
                     }
 
 
-                    switch (action)
+                    switch (action.ToLower())
                     {
                         case "encrypt":
                                key =  odr + toUnixTime(DateTime.Now) + ".txt";
