@@ -108,6 +108,8 @@ ErrorHappen:
     ' totalling 0.85; with the earlier 0.05 and 0.1 this reaches 1.
     sngUpdate = ((1 / (FileLen(strTextFile) / 13)) * 0.85)
 
+    ' A run that failed left the file open.
+    FileClose(1)
     FileOpen(1, strTextFile, OpenMode.Input)
 
     dbSource = DAODBEngine_definst.Workspaces(0).OpenDatabase(strSource, False, False, ";pwd=DATABASE_PASSWORD")
