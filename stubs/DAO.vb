@@ -20,8 +20,7 @@ Namespace Global.DAO
     Private ReadOnly connection As SqliteConnection
 
     Friend Sub New(ByVal Name As String)
-      ' SQLite opens the file itself, past Mono's mapping of Windows paths, so the separators are turned here.
-      connection = New SqliteConnection("Data Source=" & Name.Replace("\"c, IO.Path.DirectorySeparatorChar))
+      connection = New SqliteConnection("Data Source=" & Name)
       connection.Open()
     End Sub
 

@@ -54,6 +54,10 @@ Public Class BranchCodeTests
   <Fact>
   Public Sub UpdateInsertsTheMissingRowsAfterABackup()
     Dim before As Byte() = File.ReadAllBytes(database)
+    ' Folders given in the boxes, as the OK handler checks them.
+    strTextFile = folder
+    strSource = folder
+    Assert.True(FileExist(strTextFile, "BRANCH CODE FILE") And FileExist(strSource, "DATABASE FILE"))
     RunUpdate()
     Assert.Equal({"01 001 002 003", "01 001 002 004", "02 999 888 777"}, Rows())
     Assert.Equal(before, File.ReadAllBytes(Path.Combine(folder, "c:", "MW" & Now.ToString("yyMMdd") & ".mdb")))
