@@ -89,6 +89,8 @@ namespace CydeNia
                                 Console.WriteLine();
                             break;
                         case "decrypt":
+                            if (args.Length < 5)
+                                throw new Exception("Syntax : wait01 <Source> <Destination> <Password> encrypt/decrypt <checksum>");
                             checksum = args[4].ToString();
                             md5key = decryptHandleKey(odr, source, checksum);
                             sha256key = EncryptWithSHA256(md5key);
@@ -107,6 +109,7 @@ namespace CydeNia
             {
 
                 Console.WriteLine(es.Message);
+                Environment.ExitCode = 1;
             }
 
         }
@@ -373,6 +376,7 @@ namespace CydeNia
         FileStream readStream = new FileStream(inputFileName, FileMode.Open, FileAccess.Read);
         byte[] readData = new byte[readStream.Length];
         readStream.Read(readData, 0, (int)readData.Length);
+        readStream.Close();
         
         encrString = EncryptString(readData, RealKey);
         FileStream saveAsFileStream = new FileStream(outputFileName, FileMode.Create, FileAccess.Write);
@@ -422,6 +426,7 @@ namespace CydeNia
             FileStream readStream = new FileStream(inputFileName, FileMode.Open, FileAccess.Read);
             StreamReader streamReader = new StreamReader(readStream, Encoding.UTF8);
             string showText = streamReader.ReadToEnd();
+            streamReader.Close();
 
             byte[] orgBytes = DecryptString(showText, RealKey);
 
@@ -429,12 +434,6 @@ namespace CydeNia
 
             FileStream saveAsFileStream = new FileStream(outputFileName, FileMode.Create, FileAccess.Write);
             int offset = orgBytes.Length - 1;
-
-            while (offset >= 0 && orgBytes[offset] == 0)
-            {
-                offset--;
-            }
-
 
             saveAsFileStream.Write(orgBytes, 0, offset + 1);
             saveAsFileStream.Close();
@@ -470,7 +469,8 @@ namespace CydeNia
             {//设置为解密模式
                 using (CryptoStream csDecrypt = new CryptoStream(msDecrypt, Aes.CreateDecryptor(), CryptoStreamMode.Read))
                 {
-                    csDecrypt.Read(orgBytes, 0, orgBytes.Length);
+                    // The plain text is shorter than the cipher text by its padding: keep only what was read.
+                    Array.Resize(ref orgBytes, csDecrypt.Read(orgBytes, 0, orgBytes.Length));
                     csDecrypt.Close();
                     msDecrypt.Close();
                 }

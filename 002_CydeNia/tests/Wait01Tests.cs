@@ -12,7 +12,8 @@ namespace CydeNia.Tests
     {
         const string Password = "12345678901";
         readonly string dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName());
-        readonly byte[] plain = System.Text.Encoding.UTF8.GetBytes("Account 1234567890, balance 42.00\n");
+        // Ends in zero bytes, as many binary files do: decrypt must keep them.
+        readonly byte[] plain = System.Text.Encoding.UTF8.GetBytes("Account 1234567890, balance 42.00\n\0\0");
 
         public Wait01Tests()
         {
