@@ -52,5 +52,9 @@ Namespace Global.DAO
         End While
       End Using
     End Sub
+
+    ' The rows were counted and their reader closed when the recordset opened: nothing is left open.
+    Public Sub Close()
+    End Sub
   End Class
 End Namespace

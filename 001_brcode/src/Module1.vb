@@ -30,9 +30,9 @@ Module Module1
       If fsoFile.FolderExists(strLocation) Then
         If strType = "BRANCH CODE FILE" Then
           ' Collapses the doubled separator, so "C:\data\" becomes "C:\data\BRCODE.TXT".
-          strLocation = Replace(strLocation & "\BRCODE.TXT", "\\", "\")
+          strLocation = Replace(strLocation & "\BRCODE.TXT", "\\BRCODE.TXT", "\BRCODE.TXT")
         ElseIf strType = "DATABASE FILE" Then
-          strLocation = Replace(strLocation & "\MASWIN2000.MDB", "\\", "\")
+          strLocation = Replace(strLocation & "\MASWIN2000.MDB", "\\MASWIN2000.MDB", "\MASWIN2000.MDB")
         End If
         If fsoFile.FileExists(strLocation) Then
           blnReturn = True
@@ -102,14 +102,14 @@ ErrorHappen:
     Dim strBkCode As String
     Dim strBrCode As String
 
+    On Error GoTo ErrorHappen
+
     frmStatus.ChangeCaption("Branch code update", "Record Update")
 
     ' Assumes 13-byte lines: 11 characters plus CR LF. A 1300-byte file gives 100 steps of 0.0085,
     ' totalling 0.85; with the earlier 0.05 and 0.1 this reaches 1.
     sngUpdate = ((1 / (FileLen(strTextFile) / 13)) * 0.85)
 
-    ' A run that failed left the file open.
-    FileClose(1)
     FileOpen(1, strTextFile, OpenMode.Input)
 
     dbSource = DAODBEngine_definst.Workspaces(0).OpenDatabase(strSource, False, False, ";pwd=DATABASE_PASSWORD")
@@ -129,6 +129,7 @@ ErrorHappen:
         strSQL = "INSERT INTO BRANCH_CODE (compcode, internal, clbkcode, clbrcode) VALUES ('" & Replace(strBankCode, "'", "''") & "', '" & Replace(strInternal, "'", "''") & "', '" & Replace(strBkCode, "'", "''") & "', '" & Replace(strBrCode, "'", "''") & "')"
         dbSource.Execute(strSQL)
       End If
+      tblSource.Close()
       sngCurrentStatus = sngCurrentStatus + sngUpdate
       frmStatus.UpdateStatus(sngCurrentStatus, False)
     End While
@@ -137,6 +138,14 @@ ErrorHappen:
     FileClose(1)             ' Close branch code file.
 
     frmStatus.UpdateStatus(1, True)
+
+    Exit Sub
+
+ErrorHappen:
+    ' Close what the failed update left open, then hand the error to the caller.
+    FileClose(1)
+    If Not dbSource Is Nothing Then dbSource.Close()
+    Throw Err.GetException()
 
   End Sub
 End Module
