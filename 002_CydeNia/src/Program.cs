@@ -433,9 +433,7 @@ namespace CydeNia
 
 
             FileStream saveAsFileStream = new FileStream(outputFileName, FileMode.Create, FileAccess.Write);
-            int offset = orgBytes.Length - 1;
-
-            saveAsFileStream.Write(orgBytes, 0, offset + 1);
+            saveAsFileStream.Write(orgBytes, 0, orgBytes.Length);
             saveAsFileStream.Close();
 
         }
