@@ -26,16 +26,15 @@ namespace CydeNia
             string checksum = string.Empty;
             string md5key = string.Empty;
             string sha256key = string.Empty;
-            string realKey = string.Empty;
 
             try
             {
                 if (args.Length >= 4)
                 {
-                    source = args[0].ToString();
-                    destination = args[1].ToString();
-                    odr = args[2].ToString();
-                    action = args[3].ToString();
+                    source = args[0];
+                    destination = args[1];
+                    odr = args[2];
+                    action = args[3];
                 }
                 else
                 {
@@ -82,8 +81,7 @@ namespace CydeNia
                                 sha256key = EncryptWithSHA256(md5key);
                                 string shortKey = sha256key.Substring(0, 32);
                                 RealKey = genRealKey(shortKey);
-                                string encryptFile = destination;
-                                EncryptFileOnce(source, encryptFile);
+                                EncryptFileOnce(source, destination);
 
                                 Console.WriteLine("OK");
                                 Console.WriteLine();
@@ -91,7 +89,7 @@ namespace CydeNia
                         case "decrypt":
                             if (args.Length < 5)
                                 throw new Exception("Syntax : wait01 <Source> <Destination> <Password> encrypt/decrypt <checksum>");
-                            checksum = args[4].ToString();
+                            checksum = args[4];
                             md5key = decryptHandleKey(odr, source, checksum);
                             sha256key = EncryptWithSHA256(md5key);
                             shortKey = sha256key.Substring(0, 32);
@@ -370,12 +368,11 @@ namespace CydeNia
 
         static void EncryptFileOnce(string inputFileName, string outputFileName)
         { 
-        string orgString = string.Empty;
         string encrString = string.Empty;
 
         FileStream readStream = new FileStream(inputFileName, FileMode.Open, FileAccess.Read);
         byte[] readData = new byte[readStream.Length];
-        readStream.Read(readData, 0, (int)readData.Length);
+        readStream.Read(readData, 0, readData.Length);
         readStream.Close();
         
         encrString = EncryptString(readData, RealKey);
@@ -421,8 +418,6 @@ namespace CydeNia
 
         static void DecryptFileOnce(string inputFileName, string outputFileName)
         {
-            string orgString = string.Empty;
-
             FileStream readStream = new FileStream(inputFileName, FileMode.Open, FileAccess.Read);
             StreamReader streamReader = new StreamReader(readStream, Encoding.UTF8);
             string showText = streamReader.ReadToEnd();
@@ -440,7 +435,6 @@ namespace CydeNia
 
         public static byte[] DecryptString(string showText, string AESKey)
         {
-            string orgString = string.Empty;
             byte[] inputByteArray = Convert.FromBase64String(showText);
             int count = inputByteArray.Length;
 
