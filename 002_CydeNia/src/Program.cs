@@ -20,9 +20,9 @@ namespace CydeNia
             //wait01 <Source> <Destination> <Password> encrypt/decrypt<checksum>
             string source = string.Empty;
             string destination = string.Empty;
-            string key = string.Empty;
+            string checksumFile = string.Empty;
             string action = string.Empty;
-            string odr = string.Empty;
+            string password = string.Empty;
             string checksum = string.Empty;
             string md5key = string.Empty;
             string sha256key = string.Empty;
@@ -33,7 +33,7 @@ namespace CydeNia
                 {
                     source = args[0];
                     destination = args[1];
-                    odr = args[2];
+                    password = args[2];
                     action = args[3];
                 }
                 else
@@ -51,7 +51,7 @@ namespace CydeNia
                 }
                 else
                 {
-                    if (checkPWD(odr))
+                    if (checkPWD(password))
                     {
                         throw new Exception("Length of password is invalid,please check it.");
                     }
@@ -76,8 +76,8 @@ namespace CydeNia
                     switch (action.ToLower())
                     {
                         case "encrypt":
-                               key =  odr + toUnixTime(DateTime.Now) + ".txt";
-                                md5key = encryptHandleKey(odr, "hashdos.exe", source, key);
+                               checksumFile =  password + toUnixTime(DateTime.Now) + ".txt";
+                                md5key = encryptHandleKey(password, "hashdos.exe", source, checksumFile);
                                 sha256key = EncryptWithSHA256(md5key);
                                 string shortKey = sha256key.Substring(0, 32);
                                 RealKey = genRealKey(shortKey);
@@ -90,7 +90,7 @@ namespace CydeNia
                             if (args.Length < 5)
                                 throw new Exception("Syntax : wait01 <Source> <Destination> <Password> encrypt/decrypt <checksum>");
                             checksum = args[4];
-                            md5key = decryptHandleKey(odr, source, checksum);
+                            md5key = decryptHandleKey(password, source, checksum);
                             sha256key = EncryptWithSHA256(md5key);
                             shortKey = sha256key.Substring(0, 32);
                             RealKey = genRealKey(shortKey);
@@ -268,12 +268,12 @@ namespace CydeNia
             return rtnKey;
         }
 
-        public static string encryptHandleKey(string accountNo, string exeFile, string source, string destinaion)
+        public static string encryptHandleKey(string accountNo, string exeFile, string source, string checksumFile)
         {
             string rtnKey = string.Empty;
-            if (File.Exists(destinaion))
+            if (File.Exists(checksumFile))
             {
-                File.Delete(destinaion);
+                File.Delete(checksumFile);
             }
             string temp = accountNo.Substring(accountNo.Length - 10, 10);
             lastDigit = temp.Substring(temp.Length - 1, 1);
@@ -281,13 +281,13 @@ namespace CydeNia
             Process p = new Process();
 
             p.StartInfo.FileName = exeFile;
-            p.StartInfo.Arguments = "\"" + source + "\" \"" + destinaion + "\"";
+            p.StartInfo.Arguments = "\"" + source + "\" \"" + checksumFile + "\"";
             p.StartInfo.CreateNoWindow = true;
             p.StartInfo.UseShellExecute = false;
             p.Start();
             p.WaitForExit();
 
-            string txtAll = File.ReadAllText(destinaion, System.Text.Encoding.Default);
+            string txtAll = File.ReadAllText(checksumFile, System.Text.Encoding.Default);
             tenchecksum = txtAll.Substring(0, 10).ToUpper();
 
             for (int i = 0; i < temp.Length; i++)
@@ -301,7 +301,7 @@ namespace CydeNia
             }
 
 
-            File.Delete(destinaion);
+            File.Delete(checksumFile);
 
             return rtnKey;
         }
@@ -420,10 +420,10 @@ namespace CydeNia
         {
             FileStream readStream = new FileStream(inputFileName, FileMode.Open, FileAccess.Read);
             StreamReader streamReader = new StreamReader(readStream, Encoding.UTF8);
-            string showText = streamReader.ReadToEnd();
+            string encrString = streamReader.ReadToEnd();
             streamReader.Close();
 
-            byte[] orgBytes = DecryptString(showText, RealKey);
+            byte[] orgBytes = DecryptString(encrString, RealKey);
 
 
 
@@ -433,9 +433,9 @@ namespace CydeNia
 
         }
 
-        public static byte[] DecryptString(string showText, string AESKey)
+        public static byte[] DecryptString(string encrString, string AESKey)
         {
-            byte[] inputByteArray = Convert.FromBase64String(showText);
+            byte[] inputByteArray = Convert.FromBase64String(encrString);
             int count = inputByteArray.Length;
 
             //解码
