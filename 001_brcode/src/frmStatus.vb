@@ -15,7 +15,7 @@ Friend Class frmStatus
         Dim lngPercent As Object
 
         ' Unless True is passed, 0% shows as 1% and 100% as 99%.
-        If IsNothing(fBorderCase) Then fBorderCase = CBool(False)
+        If IsNothing(fBorderCase) Then fBorderCase = False
 
         ' Fraction scaled to percent, rounded half up: 0.456 gives Int(46.1) = 46.
         lngPercent = Int(100 * sngPercent + 0.5)
@@ -31,8 +31,7 @@ Friend Class frmStatus
             If Not fBorderCase Then lngPercent = 99
         End If
 
-        Dim percent As String = VB6.Format(lngPercent, "") + "%"
-        lpercent.Text = percent
+        lpercent.Text = VB6.Format(lngPercent, "") + "%"
         ProBar.Value = lngPercent
     End Sub
 
