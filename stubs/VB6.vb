@@ -4,7 +4,7 @@ Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
 
   Public Module Support
     Public Function Format(ByVal Expression As Object, Optional ByVal Style As String = "") As String
-      ' In a VB6 date style m is the month unless it follows an hour; .NET would read it as minutes.
+      ' In a VB6 date style without hours m is the month; .NET would read it as minutes.
       If TypeOf Expression Is Date AndAlso InStr(Style, "h", CompareMethod.Text) = 0 Then Style = Replace(Style, "m", "M")
       Return Strings.Format(Expression, Style)
     End Function
